@@ -23,9 +23,9 @@ Public Class MainForm
         Try
             ' Access COM objects for Outlook to query version & mapping data
             Dim ObjTypeGUID As New Guid("0006F03A-0000-0000-C000-000000000046")
-            ' The object is created late-bound from its CLSID. Any failure here, including an
+            ' The object is created late-bound from its ProgId. Any failure here, including an
             ' unregistered class, lands in the Catch below and only changes the version label.
-            OlObj = Activator.CreateInstance(Type.GetTypeFromCLSID(ObjTypeGUID))
+            OlObj = CreateObject("Outlook.Application")
             OutlookNameSpace = OlObj.GetNamespace("MAPI")
             OutlookNameSpace.Logon()
             OutlookVer = OlObj.Application.Version
@@ -224,12 +224,12 @@ Public Class MainForm
         Dim i As Integer
         For Each imm As String In ImMessageFiles
             ContainerList(i).FolderPath = imm
-            Dim FolderTmp As String = imm.Substring(imm.LastIndexOf("\") + 1)
+            Dim FolderTmp As String = imm.Substring(imm.LastIndexOf(System.IO.Path.DirectorySeparatorChar) + 1)
             ' Drops the four-character ".imm" extension, so "Old_Inbox.imm" gives "Old_Inbox",
             ' which then becomes the display name "Old Inbox".
             FolderTmp = FolderTmp.Remove(FolderTmp.Length - 4)
             ContainerList(i).FolderName = FolderTmp.Replace("_", " ")
-            ContainerList(i).FolderBase = imm.Substring(0, imm.LastIndexOf("\"))
+            ContainerList(i).FolderBase = imm.Substring(0, imm.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
             ImMailFolders.Items.Add(ContainerList(i).FolderName & "  --> " & imm)
             i += 1
         Next
