@@ -115,6 +115,8 @@ Public Class MainForm
                 End While
 
                 If Container.FolderPath <> "" Then
+                    FoundSubject = False
+                    TmpHeader = ""
                     Dim MsgFile As System.IO.StreamReader
                     MsgFile = My.Computer.FileSystem.OpenTextFileReader(Container.FolderPath)
                     While MsgFile.EndOfStream = False
@@ -154,7 +156,7 @@ Public Class MainForm
                                     TmpHeader = TmpHeader & LineBuf.Substring(zero) & vbCrLf
                                 End If
                                 TmpStr = LineBuf.Substring(zero) & vbCrLf
-                                TmpFilePath = WriteMessage(FolderBrowser.SelectedPath & "\" & Container.FolderName, SafeSubhead, TmpHeader)
+                                TmpFilePath = WriteMessage(TmpName, SafeSubhead, TmpHeader)
                                 ' The next message starts with the marker line, so its header
                                 ' still contains that line when it is written.
                                 TmpHeader = TmpStr
@@ -173,7 +175,7 @@ Public Class MainForm
                     ' The last message in a file has no following marker, so it is written here. A
                     ' cancelled export skips this write, but the button reset below still runs.
                     If FoundSubject = True And TmpHeader.Length > 0 Then
-                        WriteMessage(FolderBrowser.SelectedPath & "\" & Container.FolderName, SafeSubhead, TmpHeader)
+                        WriteMessage(TmpName, SafeSubhead, TmpHeader)
                     End If
                 End If
             Next
