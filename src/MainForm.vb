@@ -57,7 +57,8 @@ Public Class MainForm
             ' The store path is ApplicationPath & "\Identities\" & identity & "\Message Store".
             IMMsgStorePath = IMFilesPath & "\Identities\" & IMIdPath & "\Message Store"
             ImDatLoc.Text = IMMsgStorePath
-            CheckDataFolder(IMMsgStorePath)
+            ImMailFolders.Items.Clear()
+            If System.IO.Directory.Exists(IMMsgStorePath) Then CheckDataFolder(IMMsgStorePath)
         End If
         'release the handles on the interop objects
         OutlookNameSpace = Nothing
@@ -139,21 +140,22 @@ Public Class MainForm
                                 SafeSubhead = SafeSubhead.Replace("<", "")
                                 SafeSubhead = SafeSubhead.Replace(">", "")
                                 SafeSubhead = SafeSubhead.Replace("|", "")
+                                SafeSubhead = SafeSubhead.Replace("""", "")
                             End If
                         Else
-                            ' Once the subject is known, a line containing "Received: from " or
-                            ' "MIME-Version: 1.0" marks the start of the next message. Text before
-                            ' the marker on that line is not carried into the new message's
-                            ' buffer.
+                            ' Once the subject is known and the header has ended at its blank line,
+                            ' a line containing "Received: from " or "MIME-Version: 1.0" marks the
+                            ' start of the next message. Text before the marker on that line ends
+                            ' the previous message.
                             Dim zero As String = LineBuf.IndexOf("Received: from ")
                             If zero = -1 Then
                                 zero = LineBuf.IndexOf("MIME-Version: 1.0")
                             End If
-                            If zero <> -1 Then
+                            If zero <> -1 And TmpHeader.Contains(vbCrLf & vbCrLf) Then
                                 'flush last message
                                 FoundSubject = False
-                                If zero >= 0 Then
-                                    TmpHeader = TmpHeader & LineBuf.Substring(zero) & vbCrLf
+                                If zero > 0 Then
+                                    TmpHeader = TmpHeader & LineBuf.Substring(0, zero) & vbCrLf
                                 End If
                                 TmpStr = LineBuf.Substring(zero) & vbCrLf
                                 TmpFilePath = WriteMessage(TmpName, SafeSubhead, TmpHeader)
@@ -169,9 +171,11 @@ Public Class MainForm
                         ' loop and the container loop.
                         System.Windows.Forms.Application.DoEvents()
                         If PleaseCancelEXPtoEML Then
+                            MsgFile.Close()
                             Exit For
                         End If
                     End While
+                    MsgFile.Close()
                     ' The last message in a file has no following marker, so it is written here. A
                     ' cancelled export skips this write, but the button reset below still runs.
                     If FoundSubject = True And TmpHeader.Length > 0 Then
@@ -320,7 +324,9 @@ Public Class MainForm
         tmpPt = sender.Location
         tmpPt.Y = tmpPt.Y + 12
         tmpPt.X = tmpPt.X + 15
-        g.DrawString("Step 1", New Font("Verdana", 8, FontStyle.Regular), New SolidBrush(Color.Black), tmpPt)
+        Using LabelFont As New Font("Verdana", 8, FontStyle.Regular)
+            g.DrawString("Step 1", LabelFont, Brushes.Black, tmpPt)
+        End Using
         g.Dispose()
     End Sub
 
@@ -338,7 +344,9 @@ Public Class MainForm
         tmpPt = sender.Location
         tmpPt.Y = tmpPt.Y + 12
         tmpPt.X = tmpPt.X + 15
-        g.DrawString("Step 2", New Font("Verdana", 8, FontStyle.Regular), New SolidBrush(Color.Black), tmpPt)
+        Using LabelFont As New Font("Verdana", 8, FontStyle.Regular)
+            g.DrawString("Step 2", LabelFont, Brushes.Black, tmpPt)
+        End Using
         g.Dispose()
     End Sub
 
@@ -359,7 +367,9 @@ Public Class MainForm
         tmpPt = sender.Location
         tmpPt.Y = tmpPt.Y + 12
         tmpPt.X = tmpPt.X + 9
-        g.DrawString("Optional", New Font("Verdana", 8, FontStyle.Regular), New SolidBrush(Color.Black), tmpPt)
+        Using LabelFont As New Font("Verdana", 8, FontStyle.Regular)
+            g.DrawString("Optional", LabelFont, Brushes.Black, tmpPt)
+        End Using
         g.Dispose()
     End Sub
 
@@ -377,7 +387,9 @@ Public Class MainForm
         tmpPt = sender.Location
         tmpPt.Y = tmpPt.Y + 12
         tmpPt.X = tmpPt.X + 17
-        g.DrawString("Finish", New Font("Verdana", 8, FontStyle.Regular), New SolidBrush(Color.Black), tmpPt)
+        Using LabelFont As New Font("Verdana", 8, FontStyle.Regular)
+            g.DrawString("Finish", LabelFont, Brushes.Black, tmpPt)
+        End Using
         g.Dispose()
     End Sub
 

@@ -13,7 +13,7 @@ Public Class ExportTests
     End Function
 
     Private Shared Function Message(ByVal Subject As String, ByVal Body As String) As String()
-        Return {"Received: from mail.example", "Subject: " & Subject, "", Body}
+        Return {"Received: from mail.example", "Subject: " & Subject, "MIME-Version: 1.0", "", Body}
     End Function
 
     Private Shared Function Exported(ByVal Folder As String) As String()
@@ -31,18 +31,18 @@ Public Class ExportTests
     Public Sub ExportWritesOneFolderPerFileAndOneEmlPerMessage()
         Dim Inbox As String() = Message("Hello: world?", "first body").
             Concat(Message("Hello: world?", "second body")).
-            Concat({"MIME-Version: 1.0", "Subject: ", "third body"}).
-            Concat(Message("a\b/c*d<e>f|g", "fourth body")).ToArray()
+            Concat({"MIME-Version: 1.0", "Subject: ", "", "third body"}).
+            Concat(Message("a\b/c*d<e>f|g""h", "fourth body")).ToArray()
         Dim Store As String = NewStore(("Inbox.imm", Inbox), ("Old_Inbox.imm", Message("Archived note", "old body")))
         Dim Out As String = NewFolder()
         Using Main As Form = OpenOn(Store)
             ClickAndChoose(Main, "ExpEML", "FolderBrowser", Out)
         End Using
         Assert.Equal({"Inbox", "Old Inbox"}, Directory.GetDirectories(Out).Select(Function(Name) Path.GetFileName(Name)).OrderBy(Function(Name) Name))
-        Assert.Equal({"Hello world 1.eml", "Hello world.eml", "No Subject.eml", "abcdefg.eml"}, Exported(Path.Combine(Out, "Inbox")))
+        Assert.Equal({"Hello world 1.eml", "Hello world.eml", "No Subject.eml", "abcdefgh.eml"}, Exported(Path.Combine(Out, "Inbox")))
         Dim First As String = File.ReadAllText(Path.Combine(Out, "Inbox", "Hello world.eml"))
         Assert.Contains("Subject: Hello: world?", First)
-        Assert.Contains("first body", First)
+        Assert.Contains("MIME-Version: 1.0" & vbCrLf & vbCrLf & "first body", First)
         Assert.DoesNotContain("second body", First)
         Assert.Equal({"Archived note.eml"}, Exported(Path.Combine(Out, "Old Inbox")))
         Dim Archived As String = File.ReadAllText(Path.Combine(Out, "Old Inbox", "Archived note.eml"))

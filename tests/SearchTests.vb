@@ -41,7 +41,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub SearchWithoutIncrediMailOffersOnlyTheManualStep()
+    Public Sub SearchWithoutIncrediMailOrItsMessageStoreOffersOnlyTheManualStep()
         Registry.CurrentUser.DeleteSubKeyTree(IncrediMailKey, False)
         Using Main As Form = StartMainForm()
             CType(Part(Main, "SearchIM"), Button).PerformClick()
@@ -51,6 +51,20 @@ Public Class SearchTests
             Assert.False(Part(Main, "ExpEML").Enabled)
             Assert.True(Part(Main, "ChooseData").Enabled)
         End Using
+        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(IncrediMailKey)
+            Key.SetValue("ApplicationPath", NewFolder())
+            Key.CreateSubKey("Identities").SetValue("", "{ID-1}")
+        End Using
+        Try
+            Using Main As Form = StartMainForm()
+                CType(Part(Main, "SearchIM"), Button).PerformClick()
+                Assert.Empty(Listed(Main))
+                Assert.False(Part(Main, "ExpEML").Enabled)
+                Assert.True(Part(Main, "ChooseData").Enabled)
+            End Using
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree(IncrediMailKey, False)
+        End Try
     End Sub
 
     <Fact>
