@@ -9,6 +9,15 @@ Public Class SearchTests
         Return CType(Part(Main, "ImMailFolders"), ListBox).Items.Cast(Of String)().ToArray()
     End Function
 
+    ''' <summary>Registers an IncrediMail install at AppFolder with version 6.29 and identity {ID-1}.</summary>
+    Private Shared Sub Register(ByVal AppFolder As String)
+        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(IncrediMailKey)
+            Key.SetValue("ApplicationPath", AppFolder)
+            Key.SetValue("Version", "6.29")
+            Key.CreateSubKey("Identities").SetValue("", "{ID-1}")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SearchReadsTheRegistryAndListsTheMessageStore()
         Dim AppFolder As String = NewFolder()
@@ -16,11 +25,7 @@ Public Class SearchTests
         IO.Directory.CreateDirectory(Store)
         IO.File.WriteAllText(IO.Path.Combine(Store, "Inbox.imm"), "")
         IO.File.WriteAllText(IO.Path.Combine(Store, "Old_Inbox.imm"), "")
-        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(IncrediMailKey)
-            Key.SetValue("ApplicationPath", AppFolder)
-            Key.SetValue("Version", "6.29")
-            Key.CreateSubKey("Identities").SetValue("", "{ID-1}")
-        End Using
+        Register(AppFolder)
         Try
             Using Main As Form = StartMainForm()
                 CType(Part(Main, "SearchIM"), Button).PerformClick()
@@ -51,10 +56,7 @@ Public Class SearchTests
             Assert.False(Part(Main, "ExpEML").Enabled)
             Assert.True(Part(Main, "ChooseData").Enabled)
         End Using
-        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(IncrediMailKey)
-            Key.SetValue("ApplicationPath", NewFolder())
-            Key.CreateSubKey("Identities").SetValue("", "{ID-1}")
-        End Using
+        Register(NewFolder())
         Try
             Using Main As Form = StartMainForm()
                 CType(Part(Main, "SearchIM"), Button).PerformClick()
