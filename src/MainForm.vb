@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 Imports Outlook = Microsoft.Office.Interop.Outlook
 Public Class MainForm
     Structure Containers
@@ -22,7 +21,6 @@ Public Class MainForm
 
         Try
             ' Access COM objects for Outlook to query version & mapping data
-            Dim ObjTypeGUID As New Guid("0006F03A-0000-0000-C000-000000000046")
             ' The object is created late-bound from its ProgId. Any failure here, including an
             ' unregistered class, lands in the Catch below and only changes the version label.
             OlObj = CreateObject("Outlook.Application")
