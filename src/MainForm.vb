@@ -15,7 +15,7 @@ Public Class MainForm
     Public OutlookVer As String
 
     Private Sub SearchIM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SearchIM.Click
-        Dim IMFilesPath, IMIdPath, IMVerPath, IMMsgStorePath As String
+        Dim IMFilesPath, IMIdentity, IMVersion, IMMsgStorePath As String
         Dim OlObj As Outlook.Application
         Dim OutlookNameSpace As Outlook.NameSpace
 
@@ -39,21 +39,21 @@ Public Class MainForm
         Else
             DataLocation.Text = "Unknown"
         End If
-        IMVerPath = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\IncrediMail", "Version", Nothing)
-        If IMVerPath IsNot Nothing Then
-            IMVer.Text = IMVerPath
+        IMVersion = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\IncrediMail", "Version", Nothing)
+        If IMVersion IsNot Nothing Then
+            IMVer.Text = IMVersion
         Else
             IMVer.Text = "Not Installed or Not Supported"
         End If
         ' Reads the key's default value, which is joined into the store path below.
-        IMIdPath = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\IncrediMail\Identities", Nothing, Nothing)
-        If IMIdPath IsNot Nothing Then
-            IMId.Text = IMIdPath
+        IMIdentity = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\IncrediMail\Identities", Nothing, Nothing)
+        If IMIdentity IsNot Nothing Then
+            IMId.Text = IMIdentity
         End If
 
-        If IMFilesPath IsNot Nothing And IMIdPath IsNot Nothing Then
+        If IMFilesPath IsNot Nothing And IMIdentity IsNot Nothing Then
             ' The store path is ApplicationPath & "\Identities\" & identity & "\Message Store".
-            IMMsgStorePath = IMFilesPath & "\Identities\" & IMIdPath & "\Message Store"
+            IMMsgStorePath = IMFilesPath & "\Identities\" & IMIdentity & "\Message Store"
             ImDatLoc.Text = IMMsgStorePath
             ImMailFolders.Items.Clear()
             If System.IO.Directory.Exists(IMMsgStorePath) Then CheckDataFolder(IMMsgStorePath)
