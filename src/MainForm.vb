@@ -125,7 +125,7 @@ Public Class MainForm
                         ' name, with the characters Windows rejects in file names removed.
                         If FoundSubject = False Then
                             TmpHeader = TmpHeader & LineBuf & vbCrLf
-                            Dim idx As String = LineBuf.IndexOf("Subject: ")
+                            Dim idx As Integer = LineBuf.IndexOf("Subject: ")
                             If idx <> -1 Then
                                 FoundSubject = True
                                 TmpSubhead = LineBuf.Substring(idx + 9)
@@ -145,17 +145,17 @@ Public Class MainForm
                             ' a line containing "Received: from " or "MIME-Version: 1.0" marks the
                             ' start of the next message. Text before the marker on that line ends
                             ' the previous message.
-                            Dim zero As String = LineBuf.IndexOf("Received: from ")
-                            If zero = -1 Then
-                                zero = LineBuf.IndexOf("MIME-Version: 1.0")
+                            Dim MarkerIdx As Integer = LineBuf.IndexOf("Received: from ")
+                            If MarkerIdx = -1 Then
+                                MarkerIdx = LineBuf.IndexOf("MIME-Version: 1.0")
                             End If
-                            If zero <> -1 And TmpHeader.Contains(vbCrLf & vbCrLf) Then
+                            If MarkerIdx <> -1 And TmpHeader.Contains(vbCrLf & vbCrLf) Then
                                 'flush last message
                                 FoundSubject = False
-                                If zero > 0 Then
-                                    TmpHeader = TmpHeader & LineBuf.Substring(0, zero) & vbCrLf
+                                If MarkerIdx > 0 Then
+                                    TmpHeader = TmpHeader & LineBuf.Substring(0, MarkerIdx) & vbCrLf
                                 End If
-                                TmpStr = LineBuf.Substring(zero) & vbCrLf
+                                TmpStr = LineBuf.Substring(MarkerIdx) & vbCrLf
                                 TmpFilePath = WriteMessage(TmpName, SafeSubhead, TmpHeader)
                                 ' The next message starts with the marker line, so its header
                                 ' still contains that line when it is written.
