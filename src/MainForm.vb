@@ -82,13 +82,12 @@ Public Class MainForm
         ' Lets the disabled buttons repaint before the modal folder dialog opens.
         System.Windows.Forms.Application.DoEvents()
 
-        Dim TmpStr, TmpName, TmpHeader, TmpSubhead, SafeSubhead, TmpFilePath As String
+        Dim TmpStr, TmpName, TmpHeader, TmpSubhead, SafeSubhead As String
         TmpStr = ""
         TmpHeader = ""
         TmpSubhead = ""
         SafeSubhead = ""
         Dim FoundSubject As Boolean = False
-        TmpFilePath = ""
 
         FolderBrowser.Description = "Select a folder to store the exported messages." _
             & Chr(13) & Chr(10) & "Exported messages will be stored in folders inside the selected folder."
@@ -156,7 +155,7 @@ Public Class MainForm
                                     TmpHeader = TmpHeader & LineBuf.Substring(0, MarkerIdx) & vbCrLf
                                 End If
                                 TmpStr = LineBuf.Substring(MarkerIdx) & vbCrLf
-                                TmpFilePath = WriteMessage(TmpName, SafeSubhead, TmpHeader)
+                                WriteMessage(TmpName, SafeSubhead, TmpHeader)
                                 ' The next message starts with the marker line, so its header
                                 ' still contains that line when it is written.
                                 TmpHeader = TmpStr
@@ -201,7 +200,7 @@ Public Class MainForm
     ''' MsgName is ByRef, so an empty subject also becomes "No Subject" in the caller's variable.
     ''' </summary>
     Function WriteMessage(ByRef Path As String, ByRef MsgName As String, ByRef MsgContent As String) As String
-        Dim UniqueName, TmpMsg, RtnVal As String
+        Dim UniqueName, TmpMsg As String
         TmpMsg = ""
         If MsgName = "" Then MsgName = "No Subject"
         UniqueName = GetUniqueName(Path, MsgName & ".eml")
@@ -210,11 +209,9 @@ Public Class MainForm
         Catch ex As Exception
             TmpMsg = "Error Exporting: " & Path & "\" & UniqueName & _
                              "Reason: " & ex.ToString & vbCrLf
-            RtnVal = TmpMsg
-            Return RtnVal
+            Return TmpMsg
         End Try
-        RtnVal = TmpMsg
-        Return RtnVal
+        Return TmpMsg
 
     End Function
 
@@ -245,7 +242,7 @@ Public Class MainForm
     Function CreateOutputFolder(ByVal FolderName As String) As Boolean
         If Not System.IO.Directory.Exists(FolderName) Then
             Try
-                Dim NewFolder As System.IO.DirectoryInfo = System.IO.Directory.CreateDirectory(FolderName)
+                System.IO.Directory.CreateDirectory(FolderName)
             Catch ex As Exception
                 Return False
             End Try
