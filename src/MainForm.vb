@@ -90,7 +90,7 @@ Public Class MainForm
         Dim FoundSubject As Boolean = False
 
         FolderBrowser.Description = "Select a folder to store the exported messages." _
-            & Chr(13) & Chr(10) & "Exported messages will be stored in folders inside the selected folder."
+            & vbCrLf & "Exported messages will be stored in folders inside the selected folder."
         If FolderBrowser.ShowDialog() = DialogResult.OK Then
             ExpEML.Visible = False
             CancelExpEML.Enabled = True
