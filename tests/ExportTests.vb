@@ -21,8 +21,7 @@ Public Class ExportTests
     End Function
 
     Private Shared Function OpenOn(ByVal Store As String) As Form
-        Dim Main As Form = StartMainForm()
-        CType(Part(Main, "SearchIM"), Button).PerformClick()
+        Dim Main As Form = SearchedMainForm()
         ClickAndChoose(Main, "ChooseData", "DataBrowser", Store)
         Return Main
     End Function

@@ -22,6 +22,13 @@ Module FormDriver
         Return Main
     End Function
 
+    ''' <summary>The main form, started and with Search clicked.</summary>
+    Function SearchedMainForm() As Form
+        Dim Main As Form = StartMainForm()
+        CType(Part(Main, "SearchIM"), Button).PerformClick()
+        Return Main
+    End Function
+
     ''' <summary>A control, dialog or shape of the form, by its designer name.</summary>
     Function Part(ByVal Main As Form, ByVal Name As String) As Object
         Return Main.GetType().GetProperty(Name, Hidden).GetValue(Main)

@@ -9,6 +9,12 @@ Public Class SearchTests
         Return CType(Part(Main, "ImMailFolders"), ListBox).Items.Cast(Of String)().ToArray()
     End Function
 
+    Private Shared Sub AssertOnlyTheManualStepIsOffered(ByVal Main As Form)
+        Assert.Empty(Listed(Main))
+        Assert.False(Part(Main, "ExpEML").Enabled)
+        Assert.True(Part(Main, "ChooseData").Enabled)
+    End Sub
+
     ''' <summary>Registers an IncrediMail install at AppFolder with version 6.29 and identity {ID-1}.</summary>
     Private Shared Sub Register(ByVal AppFolder As String)
         Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(IncrediMailKey)
@@ -27,8 +33,7 @@ Public Class SearchTests
         IO.File.WriteAllText(IO.Path.Combine(Store, "Old_Inbox.imm"), "")
         Register(AppFolder)
         Try
-            Using Main As Form = StartMainForm()
-                CType(Part(Main, "SearchIM"), Button).PerformClick()
+            Using Main As Form = SearchedMainForm()
                 Assert.Equal(GetType(Microsoft.Office.Interop.Outlook.Application).Assembly.GetName().Version.ToString(), Part(Main, "OlVer").Text)
                 Assert.Equal("6.29", Part(Main, "IMVer").Text)
                 Assert.Equal(AppFolder, Part(Main, "DataLocation").Text)
@@ -48,21 +53,15 @@ Public Class SearchTests
     <Fact>
     Public Sub SearchWithoutIncrediMailOrItsMessageStoreOffersOnlyTheManualStep()
         Registry.CurrentUser.DeleteSubKeyTree(IncrediMailKey, False)
-        Using Main As Form = StartMainForm()
-            CType(Part(Main, "SearchIM"), Button).PerformClick()
+        Using Main As Form = SearchedMainForm()
             Assert.Equal("Unknown", Part(Main, "DataLocation").Text)
             Assert.Equal("Not Installed or Not Supported", Part(Main, "IMVer").Text)
-            Assert.Empty(Listed(Main))
-            Assert.False(Part(Main, "ExpEML").Enabled)
-            Assert.True(Part(Main, "ChooseData").Enabled)
+            AssertOnlyTheManualStepIsOffered(Main)
         End Using
         Register(NewFolder())
         Try
-            Using Main As Form = StartMainForm()
-                CType(Part(Main, "SearchIM"), Button).PerformClick()
-                Assert.Empty(Listed(Main))
-                Assert.False(Part(Main, "ExpEML").Enabled)
-                Assert.True(Part(Main, "ChooseData").Enabled)
+            Using Main As Form = SearchedMainForm()
+                AssertOnlyTheManualStepIsOffered(Main)
             End Using
         Finally
             Registry.CurrentUser.DeleteSubKeyTree(IncrediMailKey, False)
@@ -74,8 +73,7 @@ Public Class SearchTests
         Registry.CurrentUser.DeleteSubKeyTree(IncrediMailKey, False)
         Dim Store As String = NewFolder()
         IO.File.WriteAllText(IO.Path.Combine(Store, "Sent_Items.imm"), "")
-        Using Main As Form = StartMainForm()
-            CType(Part(Main, "SearchIM"), Button).PerformClick()
+        Using Main As Form = SearchedMainForm()
             ClickAndChoose(Main, "ChooseData", "DataBrowser", Store)
             Assert.Equal({"Sent Items  --> " & IO.Path.Combine(Store, "Sent_Items.imm")}, Listed(Main))
             Assert.Equal(Store, Part(Main, "ImDatLoc").Text)
